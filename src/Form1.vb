@@ -58,6 +58,17 @@ Public Class Form1
     Private Sub DoUpdate()
         Buffer = Buffer + TextData
     End Sub
+    Private Sub pollSerialPort()
+        Do Until IsDisposed
+            Try
+                If SerialPort1.IsOpen AndAlso SerialPort1.BytesToRead > 0 Then
+                    SerialPort1_DataReceived(SerialPort1, Nothing)
+                End If
+            Catch ex As Exception
+            End Try
+            Thread.Sleep(10)
+        Loop
+    End Sub
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         comPorts = SerialPort.GetPortNames()
@@ -86,6 +97,13 @@ Public Class Form1
             ' sent in that code page.
             .Encoding = System.Text.Encoding.Default
         End With
+        ' Mono's SerialPort never raises DataReceived, so there a background loop calls the
+        ' handler while bytes wait on the open port.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then
+            Dim monoReader As New Thread(AddressOf pollSerialPort)
+            monoReader.IsBackground = True
+            monoReader.Start()
+        End If
 
         Dim y As Integer = 19
         Dim x As Integer = 0
@@ -174,7 +192,7 @@ Public Class Form1
         If SerialPort1.IsOpen Then
             ' AT+ENTM is sent before closing, as the other paths do when leaving the "+++"
             ' session.
-            SerialPort1.Write("AT+ENTM")
+            SerialPort1.Write("AT+ENTM" + vbCrLf)
             SerialPort1.Close()
             isOpenPort = False
         End If
@@ -368,7 +386,7 @@ Public Class Form1
             ' Field 0 is channel, 1 SSID, 2 MAC, 3 security, 4 signal.
             cnt = 8
             ReDim mybuf(vWSCan, cnt)
-            For i = sidx To vWSCan - sidx
+            For i = sidx To vWSCan
                 rSplit = (rdata(i)).Split(",")
                 For j = 0 To cnt
                     Try
