@@ -65,6 +65,7 @@ Public Class Form1
                     SerialPort1_DataReceived(SerialPort1, Nothing)
                 End If
             Catch ex As Exception
+                ' The port may close, or the form go, between the check and the read.
             End Try
             Thread.Sleep(10)
         Loop
