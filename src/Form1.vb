@@ -83,11 +83,12 @@ Public Class Form1
             End If
             portNameComboBox.Items.Add(Port)
         Next
-        ' With no serial ports the list is empty and Items(0) throws during Load.
-        portNameComboBox.Text = portNameComboBox.Items(0)
+        ' With no serial ports the list and "Serial Port" stay empty, and openPort takes the name
+        ' that is typed there.
+        If portNameComboBox.Items.Count > 0 Then portNameComboBox.Text = portNameComboBox.Items(0)
 
         With SerialPort1
-            .PortName = portNameComboBox.Text
+            If portNameComboBox.Text <> "" Then .PortName = portNameComboBox.Text
             .BaudRate = 57600  'must be same baud rate as printer
             .Parity = IO.Ports.Parity.None
             .DataBits = 8
@@ -312,6 +313,7 @@ Public Class Form1
             Catch ex As Exception
                 MsgBox("Write Fail !!!")
                 SerialPort1.Close()
+                isOpenPort = False
                 ReleasePortButton.Enabled = False
                 portNameComboBox.Enabled = True
                 writeProgressBar.Value = 0
@@ -397,9 +399,8 @@ Public Class Form1
                     End Try
                 Next
             Next
-            ' Only 22 display rows exist; a longer list throws after the first 22 are filled, and
-            ' the Catch shows the error message.
-            For n = 0 To vWSCan - sidx
+            ' Only 22 display rows exist, so a longer list shows its first 22 lines.
+            For n = 0 To Math.Min(vWSCan - sidx, 21)
 
                 MacAddressTxtBoxArr(n).Text = mybuf(n + sidx, 2)
                 ChannelTxtBoxArr(n).Text = mybuf(n + sidx, 0)

@@ -23,6 +23,24 @@ Public Class CardJobTests
     End Sub
 
     <Fact>
+    Public Sub SaveThatFailsAfterTheHandshakeStartsANewSessionNextTime()
+        Using run As New CardSession()
+            run.Form.ssidTextBox.Text = "Office"
+            run.Form.SecurityModeComboBox.SelectedIndex = 3
+            run.Form.KeyTextBox.Text = "secret"
+            ' The card goes once it has the SSID, so the key's write after it fails.
+            Threading.Tasks.Task.Run(Sub()
+                                         Threading.SpinWait.SpinUntil(Function() run.Printed().Contains("AT+WSSSID=Office"), 20000)
+                                         run.Card.Kill()
+                                     End Sub)
+            run.Form.writeAndResetButton.PerformClick()
+            run.Form.ReadMacButton.PerformClick()
+            Assert.True(CardSession.WaitFor(Function() run.Messages.Count > 1))
+            Assert.Equal({"Write Fail !!!", "Port Error"}, run.Messages)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ReadMacShowsTheCardsAddress()
         Using run As New CardSession()
             run.Form.ReadMacButton.PerformClick()

@@ -11,20 +11,20 @@ Friend Class CardSession
     Friend ReadOnly Messages As New List(Of String)
     Friend ReadOnly Port As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
     Private ReadOnly printedLines As New List(Of String)
-    Private ReadOnly card As Process
+    Friend ReadOnly Card As Process
     Private WithEvents closer As New Timer With {.Interval = 200, .Enabled = True}
 
     Sub New(Optional points As String = "")
         File.WriteAllText(Port + ".scan", points)
         Dim script = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../stubs/wifi_card.py")
-        card = New Process With {.StartInfo = New ProcessStartInfo("python3", String.Join(" ", script, Port, "001122AABBCC", Port + ".scan")) With {.UseShellExecute = False, .RedirectStandardOutput = True}}
-        AddHandler card.OutputDataReceived, Sub(sender, e)
+        Card = New Process With {.StartInfo = New ProcessStartInfo("python3", String.Join(" ", script, Port, "001122AABBCC", Port + ".scan")) With {.UseShellExecute = False, .RedirectStandardOutput = True}}
+        AddHandler Card.OutputDataReceived, Sub(sender, e)
                                                  SyncLock printedLines
                                                      If e.Data IsNot Nothing Then printedLines.Add(e.Data)
                                                  End SyncLock
                                              End Sub
-        card.Start()
-        card.BeginOutputReadLine()
+        Card.Start()
+        Card.BeginOutputReadLine()
         Assert.True(WaitFor(Function() Printed.Contains("card on " + Port)))
         Form.Show()
         Form.portNameComboBox.Text = Port
@@ -63,7 +63,7 @@ Friend Class CardSession
     Public Sub Dispose() Implements IDisposable.Dispose
         closer.Dispose()
         Form.Dispose()
-        card.Kill()
+        If Not Card.HasExited Then Card.Kill()
         File.Delete(Port)
         File.Delete(Port + ".scan")
     End Sub

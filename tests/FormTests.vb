@@ -12,6 +12,33 @@ Public Class FormTests
         End Using
     End Sub
 
+    Private Declare Function unshare Lib "libc" (flags As Integer) As Integer
+    Private Declare Function mount Lib "libc" (source As String, target As String, type As String, flags As Long, data As IntPtr) As Integer
+
+    <Fact>
+    Public Sub StartWithNoSerialPortsLeavesThePortToType()
+        Dim failure As Exception = Nothing
+        Dim portless As New Threading.Thread(Sub()
+                                                 Try
+                                                     Using form As New Form1
+                                                         ' This thread alone sees an empty /dev, as on a machine with no serial ports:
+                                                         ' its own mount namespace (CLONE_NEWNS), kept private (MS_REC Or MS_PRIVATE).
+                                                         Assert.Equal(0, unshare(&H20000))
+                                                         Assert.Equal(0, mount("none", "/", "", &H44000, IntPtr.Zero))
+                                                         Assert.Equal(0, mount("none", "/dev", "tmpfs", 0, IntPtr.Zero))
+                                                         form.Show()
+                                                         Assert.Empty(form.portNameComboBox.Items)
+                                                         Assert.Equal(22, CardSession.ScanRows(form).Length)
+                                                     End Using
+                                                 Catch ex As Exception
+                                                     failure = ex
+                                                 End Try
+                                             End Sub)
+        portless.Start()
+        portless.Join()
+        Assert.Null(failure)
+    End Sub
+
     <Theory>
     <InlineData(0, "NONE,WEP", "Key (10 or 26 HEX)", False, False)>
     <InlineData(1, "WEP", "Key (10 or 26 HEX)", True, True)>
