@@ -358,7 +358,7 @@ Public Class Form1
     End Sub
 
 
-    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WiFiScanTimer.Tick
+    Private Sub WiFiScanTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WiFiScanTimer.Tick
         Dim checkChar As String, sidx As Integer, vWSCan As Long, cnt As Long
         Dim wifiloop As Integer
         Dim mybuf(1, 1) As String
