@@ -107,13 +107,13 @@ Public Class Form1
             monoReader.Start()
         End If
 
-        Dim y As Integer = 19
+        Dim rowSpacing As Integer = 19
         Dim x As Integer = 0
         ' 22 rows, 19 px apart from y = 18, so the last row sits at 417; the Left values line the
         ' columns up under the header labels.
         For x = 0 To 21
             MacAddressTxtBoxArr(x) = New TextBox
-            MacAddressTxtBoxArr(x).Top = x * y + 18
+            MacAddressTxtBoxArr(x).Top = x * rowSpacing + 18
             MacAddressTxtBoxArr(x).Left = 290
             MacAddressTxtBoxArr(x).Width = 115
             MacAddressTxtBoxArr(x).Font = New System.Drawing.Font("MS Gothic", 8, Drawing.FontStyle.Regular)
@@ -124,7 +124,7 @@ Public Class Form1
             Me.Controls.Add(MacAddressTxtBoxArr(x))
 
             ChannelTxtBoxArr(x) = New TextBox
-            ChannelTxtBoxArr(x).Top = x * y + 18
+            ChannelTxtBoxArr(x).Top = x * rowSpacing + 18
             ChannelTxtBoxArr(x).Left = 408
             ChannelTxtBoxArr(x).Width = 42
             ChannelTxtBoxArr(x).Font = New System.Drawing.Font("MS Gothic", 8, Drawing.FontStyle.Regular)
@@ -135,7 +135,7 @@ Public Class Form1
             Me.Controls.Add(ChannelTxtBoxArr(x))
 
             SSIDTxtBoxArr(x) = New TextBox
-            SSIDTxtBoxArr(x).Top = x * y + 18
+            SSIDTxtBoxArr(x).Top = x * rowSpacing + 18
             SSIDTxtBoxArr(x).Left = 453
             SSIDTxtBoxArr(x).Width = 140
             SSIDTxtBoxArr(x).Font = New System.Drawing.Font("MS Gothic", 8, Drawing.FontStyle.Regular)
@@ -149,7 +149,7 @@ Public Class Form1
             AddHandler SSIDTxtBoxArr(x).MouseLeave, AddressOf doChangeColorBack
 
             SecurityTxtBoxArr(x) = New TextBox
-            SecurityTxtBoxArr(x).Top = x * y + 18
+            SecurityTxtBoxArr(x).Top = x * rowSpacing + 18
             SecurityTxtBoxArr(x).Left = 596
             SecurityTxtBoxArr(x).Width = 150
             SecurityTxtBoxArr(x).Font = New System.Drawing.Font("MS Gothic", 8, Drawing.FontStyle.Regular)
@@ -159,7 +159,7 @@ Public Class Form1
             Me.Controls.Add(SecurityTxtBoxArr(x))
 
             SignalTxtBoxArr(x) = New TextBox
-            SignalTxtBoxArr(x).Top = x * y + 18
+            SignalTxtBoxArr(x).Top = x * rowSpacing + 18
             SignalTxtBoxArr(x).Left = 749
             SignalTxtBoxArr(x).Width = 60
             SignalTxtBoxArr(x).Font = New System.Drawing.Font("MS Gothic", 8, Drawing.FontStyle.Regular)
@@ -359,9 +359,9 @@ Public Class Form1
 
 
     Private Sub WiFiScanTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WiFiScanTimer.Tick
-        Dim checkChar As String, sidx As Integer, vWSCan As Long, cnt As Long
-        Dim wifiloop As Integer
-        Dim mybuf(1, 1) As String
+        Dim checkChar As String, sidx As Integer, lastLine As Long, lastField As Long
+        Dim lineIndex As Integer
+        Dim fields(1, 1) As String
         SerialPort1.Write("AT+ENTM" + vbCrLf)
         isOpenPort = False
         Timer2.Enabled = False
@@ -374,39 +374,39 @@ Public Class Form1
 
         rdata = pickup.Split(vbLf)
         Try
-            vWSCan = UBound(rdata)
-            For wifiloop = 0 To vWSCan
+            lastLine = UBound(rdata)
+            For lineIndex = 0 To lastLine
                 ' The header row is found by "Ch" at positions 1 and 2; data rows start on the
                 ' next line. A line shorter than three characters before it throws and ends in the
                 ' error message.
-                checkChar = (rdata(wifiloop)).Substring(1, 2)
+                checkChar = (rdata(lineIndex)).Substring(1, 2)
                 If checkChar = "Ch" Then
-                    sidx = wifiloop + 1
+                    sidx = lineIndex + 1
                     Exit For
                 End If
             Next
             ' Each row is split on commas into at most 9 fields; missing fields stay Nothing.
             ' Field 0 is channel, 1 SSID, 2 MAC, 3 security, 4 signal.
-            cnt = 8
-            ReDim mybuf(vWSCan, cnt)
-            For i = sidx To vWSCan
+            lastField = 8
+            ReDim fields(lastLine, lastField)
+            For i = sidx To lastLine
                 rSplit = (rdata(i)).Split(",")
-                For j = 0 To cnt
+                For j = 0 To lastField
                     Try
-                        mybuf(i, j) = rSplit(j)
+                        fields(i, j) = rSplit(j)
                     Catch ex As Exception
                         Exit For
                     End Try
                 Next
             Next
             ' Only 22 display rows exist, so a longer list shows its first 22 lines.
-            For n = 0 To Math.Min(vWSCan - sidx, 21)
+            For n = 0 To Math.Min(lastLine - sidx, 21)
 
-                MacAddressTxtBoxArr(n).Text = mybuf(n + sidx, 2)
-                ChannelTxtBoxArr(n).Text = mybuf(n + sidx, 0)
-                SSIDTxtBoxArr(n).Text = mybuf(n + sidx, 1)
-                SecurityTxtBoxArr(n).Text = mybuf(n + sidx, 3)
-                SignalTxtBoxArr(n).Text = mybuf(n + sidx, 4)
+                MacAddressTxtBoxArr(n).Text = fields(n + sidx, 2)
+                ChannelTxtBoxArr(n).Text = fields(n + sidx, 0)
+                SSIDTxtBoxArr(n).Text = fields(n + sidx, 1)
+                SecurityTxtBoxArr(n).Text = fields(n + sidx, 3)
+                SignalTxtBoxArr(n).Text = fields(n + sidx, 4)
             Next
         Catch ex As Exception
             MsgBox("Error !!!, Please try again")
@@ -542,14 +542,14 @@ Public Class Form1
         Dim pickup As String = Buffer
         Dim rdata As String()
         Dim rSplit() As String
-        Dim i As Integer, checkChar As String, sidx As Integer, vWSCan As Long
+        Dim i As Integer, checkChar As String, sidx As Integer, lastLine As Long
         Dim field1 As String, field2 As String, field3 As String, field4 As String, field5 As String, field6 As String
         Dim myMac(3) As String
 
         rdata = pickup.Split(vbLf)
         Try
-            vWSCan = UBound(rdata)
-            For i = 0 To vWSCan
+            lastLine = UBound(rdata)
+            For i = 0 To lastLine
                 ' Lines shorter than seven characters before the echo throw here and end in the
                 ' error message.
                 checkChar = (rdata(i)).Substring(0, 7)
@@ -558,7 +558,7 @@ Public Class Form1
                     Exit For
                 End If
             Next
-            vWSCan = 1
+            lastLine = 1
             ' The line after the echoed command is read from its sixth character up to the first
             ' NUL; its first 12 characters become the address, e.g. "001122AABBCC" shows as
             ' "00:11:22:AA:BB:CC".
