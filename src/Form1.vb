@@ -32,7 +32,7 @@ Public Class Form1
         Dim byteToRead As Integer = SerialPort1.BytesToRead
         ' The upper bound is inclusive, so the array has byteToRead + 1 slots and the last stays
         ' zero.
-        ReDim ReceivedData((byteToRead))
+        ReDim ReceivedData(byteToRead)
         RawData = ""
         TextData = ""
 
@@ -178,16 +178,13 @@ Public Class Form1
 
     End Sub
     Protected Sub doCopySSID(ByVal sender As Object, ByVal e As EventArgs)
-        Dim cssid As TextBox = DirectCast(sender, TextBox)
-        ssidTextBox.Text = cssid.Text
+        ssidTextBox.Text = DirectCast(sender, TextBox).Text
     End Sub
     Protected Sub doChangeColor(ByVal sender As Object, ByVal e As EventArgs)
-        Dim color As TextBox = DirectCast(sender, TextBox)
-        color.BackColor = Drawing.Color.Yellow
+        DirectCast(sender, TextBox).BackColor = Drawing.Color.Yellow
     End Sub
     Protected Sub doChangeColorBack(ByVal sender As Object, ByVal e As EventArgs)
-        Dim color As TextBox = DirectCast(sender, TextBox)
-        color.BackColor = Drawing.Color.White
+        DirectCast(sender, TextBox).BackColor = Drawing.Color.White
     End Sub
 
     Private Sub Form1_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
@@ -333,7 +330,6 @@ Public Class Form1
         If Not isOpenPort Then
             openPort()
         End If
-        Dim sentData As String = "AT+WSCAN" + vbCrLf
        
         ' Set before the command is written so the whole reply goes into Buffer; Buffer is cleared
         ' so only this reply is parsed.
@@ -341,7 +337,7 @@ Public Class Form1
         Buffer = ""
 
         Try
-            SerialPort1.Write(sentData)
+            SerialPort1.Write("AT+WSCAN" + vbCrLf)
             ' WiFiScanTimer parses the reply after 10 s; meanwhile Timer2 steps the bar once a
             ' second toward its maximum of 10.
             WiFiScanTimer.Enabled = True
@@ -366,20 +362,19 @@ Public Class Form1
         isOpenPort = False
         Timer2.Enabled = False
         writeProgressBar.Value = 0
-        Dim pickup As String = Buffer
         Dim rdata() As String
         Dim rSplit() As String
         Dim i As Integer
         Dim j As Integer
 
-        rdata = pickup.Split(vbLf)
+        rdata = Buffer.Split(vbLf)
         Try
             lastLine = UBound(rdata)
             For lineIndex = 0 To lastLine
                 ' The header row is found by "Ch" at positions 1 and 2; data rows start on the
                 ' next line. A line shorter than three characters before it throws and ends in the
                 ' error message.
-                checkChar = (rdata(lineIndex)).Substring(1, 2)
+                checkChar = rdata(lineIndex).Substring(1, 2)
                 If checkChar = "Ch" Then
                     sidx = lineIndex + 1
                     Exit For
@@ -390,7 +385,7 @@ Public Class Form1
             lastField = 8
             ReDim fields(lastLine, lastField)
             For i = sidx To lastLine
-                rSplit = (rdata(i)).Split(",")
+                rSplit = rdata(i).Split(",")
                 For j = 0 To lastField
                     Try
                         fields(i, j) = rSplit(j)
@@ -517,11 +512,10 @@ Public Class Form1
         If Not isOpenPort Then
             openPort()
         End If
-        Dim senddata As String = "AT+WMAC" + vbCrLf
         confirmKeepData = True
         Buffer = ""
         Try
-            SerialPort1.Write(senddata)
+            SerialPort1.Write("AT+WMAC" + vbCrLf)
             ReadTimer.Enabled = True
             writeProgressBar.Minimum = 0
             writeProgressBar.Maximum = 1
@@ -539,30 +533,27 @@ Public Class Form1
         SerialPort1.Write("AT+ENTM" + vbCrLf)
         isOpenPort = False
         writeProgressBar.Value = 0
-        Dim pickup As String = Buffer
         Dim rdata As String()
         Dim rSplit() As String
         Dim i As Integer, checkChar As String, sidx As Integer, lastLine As Long
         Dim field1 As String, field2 As String, field3 As String, field4 As String, field5 As String, field6 As String
-        Dim myMac(3) As String
 
-        rdata = pickup.Split(vbLf)
+        rdata = Buffer.Split(vbLf)
         Try
             lastLine = UBound(rdata)
             For i = 0 To lastLine
                 ' Lines shorter than seven characters before the echo throw here and end in the
                 ' error message.
-                checkChar = (rdata(i)).Substring(0, 7)
+                checkChar = rdata(i).Substring(0, 7)
                 If checkChar = "AT+WMAC" Then
                     sidx = i + 1
                     Exit For
                 End If
             Next
-            lastLine = 1
             ' The line after the echoed command is read from its sixth character up to the first
             ' NUL; its first 12 characters become the address, e.g. "001122AABBCC" shows as
             ' "00:11:22:AA:BB:CC".
-            rSplit = (rdata(sidx)).Substring(5).Split(Chr(0))
+            rSplit = rdata(sidx).Substring(5).Split(Chr(0))
             field1 = rSplit(0).Substring(0, 2)
             field2 = rSplit(0).Substring(2, 2)
             field3 = rSplit(0).Substring(4, 2)
